@@ -88,8 +88,8 @@ Module Areaemetro
     End Function
 
     Public Function grabba_TZ(testone As String) As String              'grabba la time zone dello stato del ip
-        Dim mmyy As String = testone            'definisco la string della tabella pagina web
-        Dim strarray() As String = mmyy.Split(">")      'tabella divisa in array per le cell
+        Dim strsplit As String = testone            'definisco la string della tabella pagina web
+        Dim strarray() As String = strsplit.Split(">")      'tabella divisa in array per le cell
         Dim j As String = strarray(75).Replace("</td", "")          'la tabella lascia dei resti nell ultimo carattere
         Return j            'restituisce le info di grab time zone
     End Function
